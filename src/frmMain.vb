@@ -50,16 +50,22 @@ Public Class frmMain
     Private Sub AddToResultList(ByVal msg As String)
         Dim systemDate As String = Now.ToString()
         Dim output As String = systemDate & ": " & msg
-        lstResult.Items.Add(output)
+        Call OnFormThread(New Action(Sub() lstResult.Items.Add(output)))
     End Sub
+
+    ' Called from DemoJob's thread, runs a step on the form's thread, which owns the controls.
+    ' Once the form is closed no thread owns them, and the step runs where it is.
+    Private Function OnFormThread(ByVal job As [Delegate]) As Object
+        If InvokeRequired AndAlso IsHandleCreated Then Return Invoke(job)
+        Return job.DynamicInvoke()
+    End Function
 
     Private Sub btnRead_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnRead.Click
         Try
             Dim demo As New System.Threading.Thread(AddressOf DemoJob)
-            ' DemoJob reads and writes controls from the worker thread, so the cross-thread check
-            ' is turned off here, before the thread starts.
-            System.Windows.Forms.Form.CheckForIllegalCrossThreadCalls = False
             demo.Start()
+            ' Read stays off until DemoJob ends, so one read runs at a time.
+            btnRead.Enabled = False
             System.Threading.Thread.Sleep(0)
         Catch ex As Exception
             Call AddToResultList("Erorr in thread process: " & ex.ToString())
@@ -69,16 +75,16 @@ Public Class frmMain
 
     Private Sub DemoJob()
         'Clear the result list.
-        lstResult.Items.Clear()
+        Call OnFormThread(New Action(AddressOf lstResult.Items.Clear))
         Try
-            If cboReadername.Text.Length = 0 Then
+            If OnFormThread(New Func(Of String)(Function() cboReadername.Text)).Length = 0 Then
                 Call AddToResultList("No RFID Reader Selected. ")
                 Exit Sub
             End If
 
             'Open a smart card reader
             'so that we can obtain access to it.
-            Dim readerName As String = cboReadername.SelectedItem
+            Dim readerName As String = OnFormThread(New Func(Of Object)(Function() cboReadername.SelectedItem))
             Dim hResult As Boolean = EZApi.OpenSmartCardReader(readerName)
             If hResult = False Then
                 Call AddToResultList("Open Smart Card Reader Error. May be it failed because wrong RFID Reader selected or no RFID reader attached.")
@@ -115,10 +121,15 @@ Public Class frmMain
             Call AddToResultList("Reading photo.")
             ' A new stream is used for each read so the bytes of an earlier photo are not mixed
             ' in. The field keeps it open, because an image made by Image.FromStream needs its
-            ' stream for as long as it lives.
+            ' stream for as long as it lives; the earlier photo is disposed when it is replaced,
+            ' which lets go of its stream.
             ms = New MemoryStream
             Call EZApi.GetPhoto(ms)
-            picMYKAD.Image = Image.FromStream(ms)
+            Dim photo As Image = Image.FromStream(ms)
+            Call OnFormThread(New Action(Sub()
+                                             If picMYKAD.Image IsNot Nothing Then picMYKAD.Image.Dispose()
+                                             picMYKAD.Image = photo
+                                         End Sub))
             Call AddToResultList("Read successful.")
             ' Only a successful read resets this, so the next press must authenticate again.
             EZApi.IsAuthenticated = False
@@ -126,6 +137,8 @@ Public Class frmMain
         Catch ex As Exception
             Call AddToResultList("Erorr in thread process: " & ex.Message)
             Exit Sub
+        Finally
+            Call OnFormThread(New Action(Sub() btnRead.Enabled = True))
         End Try
 
     End Sub

@@ -21,6 +21,8 @@ Public Class FrmMainTests
         Environment.SetEnvironmentVariable("EZAPI_READERS", readers)
         ' A read that fails after authenticating leaves the card authenticated, as the form means.
         EZApi.IsAuthenticated = False
+        ' Each control must be touched only on the form's own thread.
+        Control.CheckForIllegalCrossThreadCalls = True
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
@@ -41,14 +43,20 @@ Public Class FrmMainTests
         End If
     End Sub
 
-    ' Presses Read with the reader chosen, waits for the worker thread's last line, and returns
-    ' the result list without its time stamps.
-    Private Shared Function Read(form As mykadpro_demo.frmMain, reader As String, lastLine As String) As String()
+    ' Presses Read with the reader chosen, as many times in a row as asked, waits for the worker
+    ' thread's last line while the form handles its messages, and returns the result list without
+    ' its time stamps.
+    Private Shared Function Read(form As mykadpro_demo.frmMain, reader As String, lastLine As String, Optional presses As Integer = 1) As String()
         form.cboReadername.SelectedItem = reader
         form.lstResult.Items.Clear()
-        form.btnRead.PerformClick()
-        SpinWait.SpinUntil(Function() form.lstResult.Items.Count > 0 AndAlso
-                               CStr(form.lstResult.Items(form.lstResult.Items.Count - 1)).Contains(lastLine), 10000)
+        For press = 1 To presses
+            form.btnRead.PerformClick()
+        Next
+        SpinWait.SpinUntil(Function()
+                               Application.DoEvents()
+                               Return form.btnRead.Enabled AndAlso form.lstResult.Items.Count > 0 AndAlso
+                                   CStr(form.lstResult.Items(form.lstResult.Items.Count - 1)).Contains(lastLine)
+                           End Function, 10000)
         Return Results(form)
     End Function
 
@@ -95,6 +103,8 @@ Public Class FrmMainTests
             For Each name In {"A", "B"}
                 Dim expected = {"Authenticating MyKad. "}.Concat(Card(name)).Concat({"Reading photo.", "Read successful."})
                 Assert.Equal(expected, Read(form, "Reader " & name, "Read successful."))
+                ' Read pressed twice at once reads the card once.
+                Assert.Equal(expected, Read(form, "Reader " & name, "Read successful.", 2))
                 Dim photo = CType(form.picMYKAD.Image, Bitmap).GetPixel(5, 6)
                 Assert.True(If(name = "A", photo.R > 200 AndAlso photo.B < 50, photo.B > 200 AndAlso photo.R < 50))
             Next
